@@ -5,7 +5,7 @@ Public Class MainForm
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        If dlgOpen.ShowDialog() = DialogResult.OK Then
+        If dlgOpen.ShowDialog() = Windows.Forms.DialogResult.OK Then
             For Each file As String In dlgOpen.FileNames
                 PDF_to_Text_VB6(file, IO.Path.ChangeExtension(file, ".txt"))
             Next
