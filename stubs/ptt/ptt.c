@@ -10,14 +10,15 @@ void PDF_to_Text_VB6(const char *inFile, const char *outFile)
     if (!document)
         return;
     FILE *out = fopen(outFile, "w");
-    for (int i = 0; out && i < poppler_document_get_n_pages(document); i++) {
-        PopplerPage *page = poppler_document_get_page(document, i);
-        gchar *text = poppler_page_get_text(page);
-        fprintf(out, "%s\n", text);
-        g_free(text);
-        g_object_unref(page);
-    }
-    if (out)
+    if (out) {
+        for (int i = 0; i < poppler_document_get_n_pages(document); i++) {
+            PopplerPage *page = poppler_document_get_page(document, i);
+            gchar *text = poppler_page_get_text(page);
+            fprintf(out, "%s\n", text);
+            g_free(text);
+            g_object_unref(page);
+        }
         fclose(out);
+    }
     g_object_unref(document);
 }
