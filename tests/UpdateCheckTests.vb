@@ -2,6 +2,7 @@ Public Class UpdateCheckTests
     Implements IDisposable
 
     Private ReadOnly folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName(), "v")).Parent.FullName
+    Private ReadOnly versionFile As String = IO.Path.Combine(folder, "v", "xxptt.txt")
     Private ReadOnly server As Process
     Private ReadOnly boxes As New List(Of String)
 
@@ -53,7 +54,7 @@ Public Class UpdateCheckTests
 
     <Fact>
     Public Sub NewerVersionPromptsAtStartAndCancelKeepsTheProgram()
-        IO.File.WriteAllText(IO.Path.Combine(folder, "v", "xxptt.txt"), "3.3")
+        IO.File.WriteAllText(versionFile, "3.3")
         Using form As New MainForm
             Assert.Equal({"OK Cancel"}, BoxesShownBy(AddressOf form.Show))
             Assert.True(form.Visible)
@@ -65,7 +66,7 @@ Public Class UpdateCheckTests
         If reply Is Nothing Then
             Net.WebRequest.DefaultWebProxy = New Net.WebProxy("127.0.0.1", FreePort())
         Else
-            IO.File.WriteAllText(IO.Path.Combine(folder, "v", "xxptt.txt"), reply)
+            IO.File.WriteAllText(versionFile, reply)
         End If
         Using form As New MainForm
             Assert.Empty(BoxesShownBy(AddressOf form.Show))
