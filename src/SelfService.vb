@@ -9,12 +9,12 @@ Module SelfService
     ''' </summary>
     Public Sub CheckLatestVer(Optional ByVal silent As Boolean = False)
         Dim strREAD As String = String.Empty
-        Dim c As New System.Net.WebClient()
+        Dim client As New System.Net.WebClient()
         Dim strMsg As String
         strMsg = "Cannot connect to the update server to check the new version, please check the Internet connection and try again." & vbCrLf & vbCrLf & "Please note that if you get the Internet connection through a proxy server, you must set the proxy in Microsoft Internet Explorer."
 
         Try
-            strREAD = c.DownloadString("http://vendor.example/v/xxptt.txt")
+            strREAD = client.DownloadString("http://vendor.example/v/xxptt.txt")
             ' Only replies of 3 to 9 characters count as a version; others are reported like a
             ' connection failure.
             If strREAD.Length > 2 And strREAD.Length < 10 Then
